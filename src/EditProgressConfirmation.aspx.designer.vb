@@ -1,0 +1,3 @@
+Partial Public Class EditProgressConfirmation
+
+End Class
