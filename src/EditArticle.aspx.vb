@@ -41,6 +41,7 @@ Public Class EditArticle
                 If Not IsDBNull(myDataReader("Title")) Then
                     txtTitle.Text = myDataReader("Title")
                 End If
+                ddlCategory.SelectedValue = myDataReader("Category").ToString()
 
                 'Populate Picture information
 
