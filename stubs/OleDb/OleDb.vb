@@ -168,8 +168,15 @@ Namespace Global.System.Data.OleDb
             Return New SqliteParameter()
         End Function
 
+        ' The site's code leaves readers open. Access takes no lock for them, but an unfinished
+        ' SQLite statement keeps its connection's later writes uncommitted and the database locked
+        ' until the reader is collected; so the rows are read at once and the statement ended.
         Public Shadows Function ExecuteReader() As OleDbDataReader
-            Return New OleDbDataReader(ToSqlite().ExecuteReader())
+            Dim rows As New DataSet() With {.EnforceConstraints = False}
+            Using reader As DbDataReader = ToSqlite().ExecuteReader()
+                rows.Load(reader, LoadOption.OverwriteChanges, "rows")
+            End Using
+            Return New OleDbDataReader(rows.Tables(0).CreateDataReader())
         End Function
 
         Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As DbDataReader
