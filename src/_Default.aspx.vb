@@ -14,7 +14,7 @@ Public Class _Default
 
             dsWeightLossProject.SelectCommand = "SELECT tblProgress.ID, tblProgress.UserID, tblProgress.UserName, tblProgress.Title, " _
             & "tblProgress.Description, tblProgress.Picture, tblProgress.Weight, tblProgress.EntryDate, " _
-            & "Count(*) AS CommentsCount FROM tblProgress LEFT JOIN tblComments ON tblProgress.ID = tblComments.Progress_FKID " _
+            & "Count(tblComments.ID) AS CommentsCount FROM tblProgress LEFT JOIN tblComments ON tblProgress.ID = tblComments.Progress_FKID " _
             & "GROUP BY tblProgress.ID, tblProgress.UserID, tblProgress.UserName, tblProgress.Title, tblProgress.Description," _
             & " tblProgress.Picture, tblProgress.Weight, tblProgress.EntryDate ORDER BY tblProgress.ID DESC"
 
