@@ -11,7 +11,7 @@ Public Class SiteFixture
 
     Public ReadOnly BaseUrl As Uri
     Private ReadOnly server As Process
-    Private ReadOnly siteDir As String = Path.Combine(Path.GetTempPath(), "wlp-site-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly SiteDir As String = Path.Combine(Path.GetTempPath(), "wlp-site-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly log As New Text.StringBuilder()
 
     Public Sub New()
