@@ -29,11 +29,6 @@ Public Class Rating
 
     Public Property MaxRating As Integer = 5
     Public Property [ReadOnly] As Boolean
-    Public Property StarCssClass As String = ""
-    ''' <summary>Accepted for the markup; nothing is saved asynchronously, so it is not used.</summary>
-    Public Property WaitingStarCssClass As String = ""
-    Public Property FilledStarCssClass As String = ""
-    Public Property EmptyStarCssClass As String = ""
 
     Protected Overrides Sub OnPreRender(e As EventArgs)
         MyBase.OnPreRender(e)
@@ -49,13 +44,11 @@ Public Class Rating
     Protected Overrides Sub RenderContents(writer As HtmlTextWriter)
         For i As Integer = 1 To MaxRating
             Dim filled As Boolean = i <= CurrentRating
-            Dim css As String = (StarCssClass & " " & If(filled, FilledStarCssClass, EmptyStarCssClass)).Trim()
             If [ReadOnly] Then
-                writer.Write("<span class=""{0}"">{1}</span>", HttpUtility.HtmlAttributeEncode(css), If(filled, "&#9733;", "&#9734;"))
+                writer.Write("<span>{0}</span>", If(filled, "&#9733;", "&#9734;"))
             Else
-                writer.Write("<label class=""{0}"" title=""{1}""><input type=""radio"" name=""{2}"" value=""{1}""{3} />{4}</label>",
-                             HttpUtility.HtmlAttributeEncode(css), i, UniqueID,
-                             If(i = CurrentRating, " checked=""checked""", ""), If(filled, "&#9733;", "&#9734;"))
+                writer.Write("<label title=""{0}""><input type=""radio"" name=""{1}"" value=""{0}""{2} />{3}</label>",
+                             i, UniqueID, If(i = CurrentRating, " checked=""checked""", ""), If(filled, "&#9733;", "&#9734;"))
             End If
         Next
     End Sub

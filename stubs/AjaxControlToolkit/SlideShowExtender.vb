@@ -21,9 +21,8 @@ Public Class Slide
 End Class
 
 ''' <summary>
-''' Shows slides in the target image and labels. The slides come from a Public Shared function
-''' named SlideShowServiceMethod that returns Slide() and takes no argument or one String (the
-''' ContextKey); it is looked up on the page at SlideShowServicePath, or on this page when that
+''' Shows slides in the target image and title label. The slides come from a Public Shared
+''' function named SlideShowServiceMethod that returns Slide() and takes no argument; it is looked up on the page at SlideShowServicePath, or on this page when that
 ''' is empty, and called on the server. A small inline script then steps through the slides with
 ''' the Previous, Next and Play buttons, without posting back.
 ''' </summary>
@@ -35,9 +34,7 @@ Public Class SlideShowExtender
     Public Property TargetControlID As String = ""
     Public Property SlideShowServicePath As String = ""
     Public Property SlideShowServiceMethod As String = ""
-    Public Property ContextKey As String
     Public Property ImageTitleLabelID As String = ""
-    Public Property ImageDescriptionLabelID As String = ""
     Public Property PreviousButtonID As String = ""
     Public Property NextButtonID As String = ""
     Public Property PlayButtonID As String = ""
@@ -52,8 +49,7 @@ Public Class SlideShowExtender
         MyBase.OnPreRender(e)
         Dim method As MethodInfo = FindServiceMethod()
         If method IsNot Nothing Then
-            Dim args As Object() = If(method.GetParameters().Length = 1, New Object() {ContextKey}, Nothing)
-            _slides = If(DirectCast(method.Invoke(Nothing, args), Slide()), New Slide() {})
+            _slides = If(DirectCast(method.Invoke(Nothing, Nothing), Slide()), New Slide() {})
         End If
         ' The first slide is shown as rendered, so the page shows it without script.
         If _slides.Length = 0 Then Return
@@ -63,21 +59,20 @@ Public Class SlideShowExtender
             image.AlternateText = _slides(0).Name
         End If
         SetText(ImageTitleLabelID, _slides(0).Name)
-        SetText(ImageDescriptionLabelID, _slides(0).Description)
     End Sub
 
     Protected Overrides Sub Render(writer As HtmlTextWriter)
         If _slides.Length = 0 OrElse Find(TargetControlID) Is Nothing Then Return
         Dim json As New List(Of String)()
         For Each s As Slide In _slides
-            json.Add(String.Format("{{src:{0},name:{1},text:{2}}}", Js(ImageUrlOf(s)), Js(s.Name), Js(s.Description)))
+            json.Add(String.Format("{{src:{0},name:{1}}}", Js(ImageUrlOf(s)), Js(s.Name)))
         Next
         Dim script As New StringBuilder()
         script.AppendLine("<script type=""text/javascript"">")
         script.AppendLine("(function () {")
         script.AppendFormat("var slides = [{0}];", String.Join(",", json)).AppendLine()
-        script.AppendFormat("var ids = [{0}, {1}, {2}, {3}, {4}, {5}];", Js(ClientIdOf(TargetControlID)), Js(ClientIdOf(ImageTitleLabelID)),
-                            Js(ClientIdOf(ImageDescriptionLabelID)), Js(ClientIdOf(PreviousButtonID)), Js(ClientIdOf(NextButtonID)), Js(ClientIdOf(PlayButtonID))).AppendLine()
+        script.AppendFormat("var ids = [{0}, {1}, {2}, {3}, {4}];", Js(ClientIdOf(TargetControlID)), Js(ClientIdOf(ImageTitleLabelID)),
+                            Js(ClientIdOf(PreviousButtonID)), Js(ClientIdOf(NextButtonID)), Js(ClientIdOf(PlayButtonID))).AppendLine()
         script.AppendFormat("var playText = {0}, stopText = {1}, autoPlay = {2}, loop = {3}, interval = {4};",
                             Js(PlayButtonText), Js(StopButtonText), AutoPlay.ToString().ToLowerInvariant(), [Loop].ToString().ToLowerInvariant(), Math.Max(PlayInterval, 100)).AppendLine()
         script.Append(
@@ -89,21 +84,20 @@ Public Class SlideShowExtender
     index = i;
     if (el[0]) { el[0].src = slides[i].src; el[0].alt = slides[i].name; }
     setText(el[1], slides[i].name);
-    setText(el[2], slides[i].text);
   }
-  function stop() { if (timer) clearInterval(timer); timer = null; setText(el[5], playText); }
-  function play() { timer = setInterval(function () { step(1); }, interval); setText(el[5], stopText); }
+  function stop() { if (timer) clearInterval(timer); timer = null; setText(el[4], playText); }
+  function play() { timer = setInterval(function () { step(1); }, interval); setText(el[4], stopText); }
   function step(n) {
     var i = index + n;
     if (i < 0 || i >= slides.length) { if (!loop) { stop(); return; } i = (i + slides.length) % slides.length; }
     show(i);
   }
   function onClick(e, action) { if (e) e.onclick = function () { action(); return false; }; }
-  onClick(el[3], function () { step(-1); });
-  onClick(el[4], function () { step(1); });
-  onClick(el[5], function () { if (timer) stop(); else play(); });
+  onClick(el[2], function () { step(-1); });
+  onClick(el[3], function () { step(1); });
+  onClick(el[4], function () { if (timer) stop(); else play(); });
   show(0);
-  if (autoPlay && slides.length > 1) play(); else setText(el[5], playText);
+  if (autoPlay && slides.length > 1) play(); else setText(el[4], playText);
 }
 if (document.readyState == 'loading') document.addEventListener('DOMContentLoaded', init); else init();
 })();
@@ -124,9 +118,8 @@ if (document.readyState == 'loading') document.addEventListener('DOMContentLoade
         Dim searched As Type = type
         Do While type IsNot Nothing
             For Each m As MethodInfo In type.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
-                Dim parameters As ParameterInfo() = m.GetParameters()
                 If String.Equals(m.Name, SlideShowServiceMethod, StringComparison.OrdinalIgnoreCase) AndAlso m.ReturnType Is GetType(Slide()) AndAlso
-                   (parameters.Length = 0 OrElse (parameters.Length = 1 AndAlso parameters(0).ParameterType Is GetType(String))) Then
+                   m.GetParameters().Length = 0 Then
                     Return m
                 End If
             Next
