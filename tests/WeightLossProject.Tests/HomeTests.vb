@@ -10,9 +10,7 @@ Public Class HomeTests
     Private Function AddEntries(ByVal member As Browser, ByVal ParamArray titles As String()) As String()
         member.SignUp(Browser.NewName())
         For Each title As String In titles
-            member.PostBack(member.Get("AddProgress.aspx"), "btnSubmitProgress", New Dictionary(Of String, String) From {
-                {"txtProgressTitle", title}, {"txtDescription", "About " & title & " and more"}, {"txtWeight", "80"}},
-                New Dictionary(Of String, Byte()) From {{"fuProgressPicture", {1, 2, 3}}})
+            member.AddProgress(title, "80", {1, 2, 3})
         Next
         Dim list As String = member.Get("list.aspx").Html
         Return titles.Select(Function(t) Regex.Match(list, "PID=(\d+)"">" & t & "<").Groups(1).Value).ToArray()

@@ -84,8 +84,7 @@ Public Class ProfileTests
         Assert.Contains("This Member has 0 Points", fresh.Text)
 
         For Each weight As String In {"87.5", "86"}
-            member.PostBack(member.Get("AddProgress.aspx"), "btnSubmitProgress", Fields(
-                "txtProgressTitle", "Week of " & name, "txtDescription", "Steady", "txtWeight", weight))
+            member.AddProgress("Week of " & name, weight)
         Next
         Dim page As WebPage = New Browser(site).Get("ProfilePage.aspx?UID=" & uid)
         Assert.Contains("This Member has 10 Points", page.Text)

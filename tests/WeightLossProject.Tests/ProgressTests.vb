@@ -6,18 +6,12 @@ Public Class ProgressTests
         Me.site = site
     End Sub
 
-    Private Shared Function AddEntry(ByVal b As Browser, ByVal title As String, ByVal weight As String, Optional ByVal picture As Byte() = Nothing) As WebPage
-        Return b.PostBack(b.Get("AddProgress.aspx"), "btnSubmitProgress", New Dictionary(Of String, String) From {
-            {"txtProgressTitle", title}, {"txtDescription", "About " & title}, {"txtWeight", weight}},
-            If(picture Is Nothing, Nothing, New Dictionary(Of String, Byte()) From {{"fuProgressPicture", picture}}))
-    End Function
-
     ''' <summary>A new member with one entry, on that entry's page.</summary>
     Private Function MemberWithEntry(ByRef b As Browser, ByRef title As String) As WebPage
         b = New Browser(site)
         b.SignUp(Browser.NewName())
         title = "Entry " & Browser.NewName()
-        AddEntry(b, title, "80")
+        b.AddProgress(title, "80")
         Return b.Get("ProgressPage.aspx?PID=" & Regex.Match(b.Get("myProgress.aspx").Html, "PID=(\d+)").Groups(1).Value)
     End Function
 
@@ -31,7 +25,7 @@ Public Class ProgressTests
         b.SignUp(Browser.NewName())
         Dim title As String = "Entry " & Browser.NewName()
         Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes("picture of " & title)
-        Assert.EndsWith("/AddProgressConfirmation.aspx", AddEntry(b, title, "82.5", bytes).Url.AbsolutePath)
+        Assert.EndsWith("/AddProgressConfirmation.aspx", b.AddProgress(title, "82.5", bytes).Url.AbsolutePath)
         Dim mine As WebPage = b.Get("myProgress.aspx")
         Assert.Contains(title, mine.Text)
         Assert.Contains("82.5", mine.Text)
@@ -120,7 +114,7 @@ Public Class ProgressTests
         Dim b As New Browser(site)
         b.SignUp(Browser.NewName())
         For w As Integer = 110 To 101 Step -1
-            AddEntry(b, "Weigh-in " & w, w.ToString())
+            b.AddProgress("Weigh-in " & w, w.ToString())
         Next
         Dim mine As WebPage = b.Get("myProgress.aspx")
         Dim chart As WebPage = b.Get(Regex.Match(mine.Html, "ProgressHistory\.aspx\?UID=[\w-]+").Value)
@@ -132,8 +126,8 @@ Public Class ProgressTests
     Public Sub MyProgressPagesThroughTheMembersOwnEntries()
         Dim b As New Browser(site)
         b.SignUp(Browser.NewName())
-        AddEntry(b, "First of mine", "90")
-        AddEntry(b, "Second of mine", "89")
+        b.AddProgress("First of mine", "90")
+        b.AddProgress("Second of mine", "89")
         Dim mine As WebPage = b.Get("myProgress.aspx")
         Assert.Contains("First of mine", mine.Text)
         Assert.DoesNotContain("Second of mine", mine.Text)

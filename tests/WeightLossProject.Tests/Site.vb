@@ -167,6 +167,13 @@ Public Class Browser
             {"UserName", userName}, {"Password", pass}})
     End Function
 
+    ''' <summary>Adds a progress entry through AddProgress.aspx, with a picture if one is given.</summary>
+    Public Function AddProgress(ByVal title As String, ByVal weight As String, Optional ByVal picture As Byte() = Nothing) As WebPage
+        Return PostBack([Get]("AddProgress.aspx"), "btnSubmitProgress", New Dictionary(Of String, String) From {
+            {"txtProgressTitle", title}, {"txtDescription", "About " & title & " and more"}, {"txtWeight", weight}},
+            If(picture Is Nothing, Nothing, New Dictionary(Of String, Byte()) From {{"fuProgressPicture", picture}}))
+    End Function
+
     Public Shared Function NewName() As String
         Return "m" & Guid.NewGuid().ToString("N").Substring(0, 10)
     End Function
