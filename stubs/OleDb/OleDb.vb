@@ -171,24 +171,31 @@ Namespace Global.System.Data.OleDb
         ' The site's code leaves readers open. Access takes no lock for them, but an unfinished
         ' SQLite statement keeps its connection's later writes uncommitted and the database locked
         ' until the reader is collected; so the rows are read at once and the statement ended.
+        ' Each SQLite command is disposed when done with: an undisposed one keeps the database
+        ' file open after its connection is closed.
         Public Shadows Function ExecuteReader() As OleDbDataReader
             Dim rows As New DataSet() With {.EnforceConstraints = False}
-            Using reader As DbDataReader = ToSqlite().ExecuteReader()
+            Using command As SqliteCommand = ToSqlite(), reader As DbDataReader = command.ExecuteReader()
                 rows.Load(reader, LoadOption.OverwriteChanges, "rows")
             End Using
             Return New OleDbDataReader(rows.Tables(0).CreateDataReader())
         End Function
 
         Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As DbDataReader
-            Return New OleDbDataReader(ToSqlite().ExecuteReader(behavior))
+            Dim command As SqliteCommand = ToSqlite()
+            Return New OleDbDataReader(command.ExecuteReader(behavior), command)
         End Function
 
         Public Overrides Function ExecuteNonQuery() As Integer
-            Return ToSqlite().ExecuteNonQuery()
+            Using command As SqliteCommand = ToSqlite()
+                Return command.ExecuteNonQuery()
+            End Using
         End Function
 
         Public Overrides Function ExecuteScalar() As Object
-            Return ToSqlite().ExecuteScalar()
+            Using command As SqliteCommand = ToSqlite()
+                Return command.ExecuteScalar()
+            End Using
         End Function
 
         Public Overrides Sub Cancel()
@@ -346,9 +353,12 @@ Namespace Global.System.Data.OleDb
         Inherits DbDataReader
 
         Private ReadOnly inner As DbDataReader
+        Private ReadOnly command As IDisposable
 
-        Friend Sub New(ByVal reader As DbDataReader)
+        ' The command, where given, is disposed when the reader closes.
+        Friend Sub New(ByVal reader As DbDataReader, Optional ByVal command As IDisposable = Nothing)
             inner = reader
+            Me.command = command
         End Sub
 
         Public Overrides ReadOnly Property Depth As Integer
@@ -395,6 +405,7 @@ Namespace Global.System.Data.OleDb
 
         Public Overrides Sub Close()
             inner.Close()
+            If command IsNot Nothing Then command.Dispose()
         End Sub
 
         Public Overrides Function GetSchemaTable() As DataTable
