@@ -33,21 +33,23 @@ Public Class AddArticle
             strFileName = "default.article.jpg"
         End If
         Dim Connection As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-        Dim insertCmd = "Insert into tblArticles (Category,Title,Picture,Details,DateAdded,UserID) Values (@f1,@f2,@f3,@f4,@f5,@f6)"
+        Using Connection
+            Dim insertCmd = "Insert into tblArticles (Category,Title,Picture,Details,DateAdded,UserID) Values (@f1,@f2,@f3,@f4,@f5,@f6)"
 
-        ' OLE DB binds parameters by position, so the AddWithValue order must match the column
-        ' list.
-        Dim Command = New OleDbCommand(insertCmd, Connection)
-        Command.CommandType = CommandType.Text
-        Command.Parameters.AddWithValue("@f1", ddlCategory.SelectedValue)
-        Command.Parameters.AddWithValue("@f2", txtTitle.Text)
-        Command.Parameters.AddWithValue("@f3", "pictures/" & strFileName)
-        Command.Parameters.AddWithValue("@f4", txtDetails.Text)
-        ' Today stores the date with no time part.
-        Command.Parameters.AddWithValue("@f5", DateTime.Today())
-        Command.Parameters.AddWithValue("@f6", UserKey)
-        Connection.Open()
-        Command.ExecuteNonQuery()
+            ' OLE DB binds parameters by position, so the AddWithValue order must match the column
+            ' list.
+            Dim Command = New OleDbCommand(insertCmd, Connection)
+            Command.CommandType = CommandType.Text
+            Command.Parameters.AddWithValue("@f1", ddlCategory.SelectedValue)
+            Command.Parameters.AddWithValue("@f2", txtTitle.Text)
+            Command.Parameters.AddWithValue("@f3", "pictures/" & strFileName)
+            Command.Parameters.AddWithValue("@f4", txtDetails.Text)
+            ' Today stores the date with no time part.
+            Command.Parameters.AddWithValue("@f5", DateTime.Today())
+            Command.Parameters.AddWithValue("@f6", UserKey)
+            Connection.Open()
+            Command.ExecuteNonQuery()
+        End Using
         Response.Redirect("AddProgressConfirmation.aspx")
 
 

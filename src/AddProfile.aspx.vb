@@ -12,57 +12,59 @@ Public Class AddProfile
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not (IsPostBack) Then
             Dim myConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-            Dim mySQL As String = "select * from profiles where wlUsername = @f1"
-            Dim myCommand As New OleDbCommand(mySQL, myConnection)
-            myCommand.CommandType = CommandType.Text
-            myCommand.Parameters.AddWithValue("@f1", User.Identity.Name)
-            myConnection.Open()
-            Dim myDataReader As OleDbDataReader = myCommand.ExecuteReader
-            ' With no profiles row for this member the form stays blank.
-            If myDataReader.HasRows Then
-                myDataReader.Read()
-                If Not IsDBNull(myDataReader("Name")) Then
-                    txtNames.Text = myDataReader("Name")
+            Using myConnection
+                Dim mySQL As String = "select * from profiles where wlUsername = @f1"
+                Dim myCommand As New OleDbCommand(mySQL, myConnection)
+                myCommand.CommandType = CommandType.Text
+                myCommand.Parameters.AddWithValue("@f1", User.Identity.Name)
+                myConnection.Open()
+                Dim myDataReader As OleDbDataReader = myCommand.ExecuteReader
+                ' With no profiles row for this member the form stays blank.
+                If myDataReader.HasRows Then
+                    myDataReader.Read()
+                    If Not IsDBNull(myDataReader("Name")) Then
+                        txtNames.Text = myDataReader("Name")
+                    End If
+                    If Not IsDBNull(myDataReader("Age")) Then
+                        txtAge.Text = myDataReader("Age")
+                    End If
+                    If Not IsDBNull(myDataReader("Sex")) Then
+                        ' Sex, Location and bgColor must each hold a value that is one of the list's
+                        ' items, since SelectedValue rejects a value the list lacks.
+                        cblGender.SelectedValue = myDataReader("Sex")
+                    End If
+                    If Not IsDBNull(myDataReader("Picture")) Then
+                        myPicture.ImageUrl = myDataReader("Picture")
+                    End If
+                    If IsDBNull(myDataReader("Picture")) Then
+                        myPicture.ImageUrl = "images\blank.jpg"
+                    End If
+                    If Not IsDBNull(myDataReader("Description")) Then
+                        txtDescription.Text = myDataReader("Description")
+                    End If
+                    If Not IsDBNull(myDataReader("Location")) Then
+                        txtLocation.SelectedValue = myDataReader("Location")
+                    End If
+                    If Not IsDBNull(myDataReader("Weight")) Then
+                        txtWeight.Text = myDataReader("Weight")
+                    End If
+                    If Not IsDBNull(myDataReader("Height")) Then
+                        txtHeight.Text = myDataReader("Height")
+                    End If
+                    If Not IsDBNull(myDataReader("targetWeight")) Then
+                        txtTargetWeight.Text = myDataReader("targetWeight")
+                    End If
+                    If Not IsDBNull(myDataReader("emailAddress")) Then
+                        txtEmail.Text = myDataReader("emailAddress")
+                    End If
+                    If Not IsDBNull(myDataReader("Website")) Then
+                        txtWebsite.Text = myDataReader("Website")
+                    End If
+                    If Not IsDBNull(myDataReader("bgColor")) Then
+                        ddlbgColor.SelectedValue = myDataReader("bgColor")
+                    End If
                 End If
-                If Not IsDBNull(myDataReader("Age")) Then
-                    txtAge.Text = myDataReader("Age")
-                End If
-                If Not IsDBNull(myDataReader("Sex")) Then
-                    ' Sex, Location and bgColor must each hold a value that is one of the list's
-                    ' items, since SelectedValue rejects a value the list lacks.
-                    cblGender.SelectedValue = myDataReader("Sex")
-                End If
-                If Not IsDBNull(myDataReader("Picture")) Then
-                    myPicture.ImageUrl = myDataReader("Picture")
-                End If
-                If IsDBNull(myDataReader("Picture")) Then
-                    myPicture.ImageUrl = "images\blank.jpg"
-                End If
-                If Not IsDBNull(myDataReader("Description")) Then
-                    txtDescription.Text = myDataReader("Description")
-                End If
-                If Not IsDBNull(myDataReader("Location")) Then
-                    txtLocation.SelectedValue = myDataReader("Location")
-                End If
-                If Not IsDBNull(myDataReader("Weight")) Then
-                    txtWeight.Text = myDataReader("Weight")
-                End If
-                If Not IsDBNull(myDataReader("Height")) Then
-                    txtHeight.Text = myDataReader("Height")
-                End If
-                If Not IsDBNull(myDataReader("targetWeight")) Then
-                    txtTargetWeight.Text = myDataReader("targetWeight")
-                End If
-                If Not IsDBNull(myDataReader("emailAddress")) Then
-                    txtEmail.Text = myDataReader("emailAddress")
-                End If
-                If Not IsDBNull(myDataReader("Website")) Then
-                    txtWebsite.Text = myDataReader("Website")
-                End If
-                If Not IsDBNull(myDataReader("bgColor")) Then
-                    ddlbgColor.SelectedValue = myDataReader("bgColor")
-                End If
-            End If
+            End Using
         End If
     End Sub
 

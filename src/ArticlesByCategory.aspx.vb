@@ -19,22 +19,24 @@ Public Class ArticlesByCategory
         Dim SQLString As String
 
         Conn = New OleDbConnection(ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-        SQLString = "select * from tblCategories where ID = @f1"
-        Comm = New OleDbCommand(SQLString, Conn)
-        Comm.CommandType = CommandType.Text
-        Comm.Parameters.AddWithValue("@f1", Request.Params("CID"))
-        Conn.Open()
-        DReader = Comm.ExecuteReader
-        ' An unknown or missing CID, or a null name, leaves lblSummary with whatever text it
-        ' already had.
-        If DReader.HasRows Then
-            ' Only the first matching row is used for the name.
-            DReader.Read()
-            If IsDBNull(DReader("CategoryName")) = False Then
-                lblSummary.Text = "Showing all Articles Posted Under '" & DReader("CategoryName") & "'"
-            End If
+        Using Conn
+            SQLString = "select * from tblCategories where ID = @f1"
+            Comm = New OleDbCommand(SQLString, Conn)
+            Comm.CommandType = CommandType.Text
+            Comm.Parameters.AddWithValue("@f1", Request.Params("CID"))
+            Conn.Open()
+            DReader = Comm.ExecuteReader
+            ' An unknown or missing CID, or a null name, leaves lblSummary with whatever text it
+            ' already had.
+            If DReader.HasRows Then
+                ' Only the first matching row is used for the name.
+                DReader.Read()
+                If IsDBNull(DReader("CategoryName")) = False Then
+                    lblSummary.Text = "Showing all Articles Posted Under '" & DReader("CategoryName") & "'"
+                End If
 
-        End If
+            End If
+        End Using
 
     End Sub
 End Class

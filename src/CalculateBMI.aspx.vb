@@ -25,77 +25,79 @@ Public Class CalculateBMI
 
         Dim cn As New OleDbConnection(ConfigurationManager.ConnectionStrings _
                     ("ConnectionString").ConnectionString)
+        Using cn
 
-        'Open the database connection 
+            'Open the database connection 
 
-        cn.Open()
+            cn.Open()
 
-        'Create a variable to store the value of the return value of the getBMI Function
-        Dim myBMI As String = getBMI(txtWeight.Text, txtHeight.Text)
+            'Create a variable to store the value of the return value of the getBMI Function
+            Dim myBMI As String = getBMI(txtWeight.Text, txtHeight.Text)
 
-        'changes text of label to user's BMI
-        lblBMI.Text = Mybmi
+            'changes text of label to user's BMI
+            lblBMI.Text = Mybmi
 
 
-        'Custome Labels which Displays the Result of the Calculated BMI Value.
-        Select Case CDbl(myBMI)
-            ' Cases are tested top down and the first match wins, so each bound only excludes what
-            ' earlier cases took; a BMI of exactly 18.5 is Underweight and exactly 25 is Normal.
-            Case Is <= 16.5
-                lblResult.Text = "Your BMI is " + Mybmi + ", You are Severely Underweight!" +
-                                           " <br/> Consult a Health Specialist and Increase your weight to achieve a Normal BMI!" +
-                                           " <br/> Refer to the Chart Below for your Ideal BMI!"
-            Case Is <= 18.5
-                lblResult.Text = "Your BMI is " + Mybmi + ", You are Underweight!" +
-                            " <br/> Consult a Health Specialist and Increase your weight to achieve a Normal BMI!" +
-                            " <br/> Refer to the Chart Below for your Ideal BMI!"
-            Case Is <= 25
-                lblResult.Text = "Your BMI is " + Mybmi + ", You have a Normal BMI." + " <B>CONGRATULATIONS!</B>" +
-                            " <br/> Exercise Regularly and Eat a Healthy Diet to Maintain your BMI!" +
-                            " <br/> Refer to the Chart Below for your Ideal BMI!"
-            Case Is <= 30
-                lblResult.Text = "Your BMI is " + Mybmi + ", You are Overweight!" +
-                            " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
-                            " <br/> Refer to the Chart Below for your Ideal BMI!"
-            Case Is <= 35
-                lblResult.Text = "Your BMI is " + Mybmi + ", You are Obese!" +
-                             " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
-                             " <br/> Refer to the Chart Below for your Ideal BMI!"
-            Case Is <= 40
-                lblResult.Text = "Your BMI is " + Mybmi + ", You are Clinically Obese!" +
-                             " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
-                             " <br/> Refer to the Chart Below for your Ideal BMI!"
-            Case Is > 40
-                lblResult.Text = "Your BMI is " + Mybmi + ", You are Dangerously Obese!" +
-                             " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
-                             " <br/> Refer to the Chart Below for your Ideal BMI!"
+            'Custome Labels which Displays the Result of the Calculated BMI Value.
+            Select Case CDbl(myBMI)
+                ' Cases are tested top down and the first match wins, so each bound only excludes what
+                ' earlier cases took; a BMI of exactly 18.5 is Underweight and exactly 25 is Normal.
+                Case Is <= 16.5
+                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Severely Underweight!" +
+                                               " <br/> Consult a Health Specialist and Increase your weight to achieve a Normal BMI!" +
+                                               " <br/> Refer to the Chart Below for your Ideal BMI!"
+                Case Is <= 18.5
+                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Underweight!" +
+                                " <br/> Consult a Health Specialist and Increase your weight to achieve a Normal BMI!" +
+                                " <br/> Refer to the Chart Below for your Ideal BMI!"
+                Case Is <= 25
+                    lblResult.Text = "Your BMI is " + Mybmi + ", You have a Normal BMI." + " <B>CONGRATULATIONS!</B>" +
+                                " <br/> Exercise Regularly and Eat a Healthy Diet to Maintain your BMI!" +
+                                " <br/> Refer to the Chart Below for your Ideal BMI!"
+                Case Is <= 30
+                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Overweight!" +
+                                " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
+                                " <br/> Refer to the Chart Below for your Ideal BMI!"
+                Case Is <= 35
+                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Obese!" +
+                                 " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
+                                 " <br/> Refer to the Chart Below for your Ideal BMI!"
+                Case Is <= 40
+                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Clinically Obese!" +
+                                 " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
+                                 " <br/> Refer to the Chart Below for your Ideal BMI!"
+                Case Is > 40
+                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Dangerously Obese!" +
+                                 " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
+                                 " <br/> Refer to the Chart Below for your Ideal BMI!"
 
-        End Select
+            End Select
 
-        'Creating Command Object, Defines the SQL Query Statement and type of CMD Command
-        'The SQL Query is assigned to the firstQuery Variable
-        Dim firstQuery As String =
-           "insert into tblBMI (Height, Weight, BMI, bmiDate, UserName) values (@f1, @f2, @f3, @f4, @f5)"
+            'Creating Command Object, Defines the SQL Query Statement and type of CMD Command
+            'The SQL Query is assigned to the firstQuery Variable
+            Dim firstQuery As String =
+               "insert into tblBMI (Height, Weight, BMI, bmiDate, UserName) values (@f1, @f2, @f3, @f4, @f5)"
 
-        Dim cmdInsertBMI As New OleDbCommand(firstQuery, cn)
-        cmdInsertBMI.CommandType = CommandType.Text
+            Dim cmdInsertBMI As New OleDbCommand(firstQuery, cn)
+            cmdInsertBMI.CommandType = CommandType.Text
 
-        ' OleDb binds parameters by position, not by name, so these calls must stay in the same
-        ' order as the columns in the query.
-        cmdInsertBMI.Parameters.AddWithValue("@f1", txtHeight.Text)
-        cmdInsertBMI.Parameters.AddWithValue("@f2", txtWeight.Text)
-        ' Stores the unrounded text that CStr produced, such as 22.8571428571429.
-        cmdInsertBMI.Parameters.AddWithValue("@f3", lblBMI.Text)
-        ' Today has no time of day, so results from the same date share one value.
-        cmdInsertBMI.Parameters.AddWithValue("@f4", Date.Today)
-        If User.Identity.IsAuthenticated Then
-            cmdInsertBMI.Parameters.AddWithValue("@f5", User.Identity.Name)
-        Else
-            cmdInsertBMI.Parameters.AddWithValue("@f5", "Anonymous")
-        End If
+            ' OleDb binds parameters by position, not by name, so these calls must stay in the same
+            ' order as the columns in the query.
+            cmdInsertBMI.Parameters.AddWithValue("@f1", txtHeight.Text)
+            cmdInsertBMI.Parameters.AddWithValue("@f2", txtWeight.Text)
+            ' Stores the unrounded text that CStr produced, such as 22.8571428571429.
+            cmdInsertBMI.Parameters.AddWithValue("@f3", lblBMI.Text)
+            ' Today has no time of day, so results from the same date share one value.
+            cmdInsertBMI.Parameters.AddWithValue("@f4", Date.Today)
+            If User.Identity.IsAuthenticated Then
+                cmdInsertBMI.Parameters.AddWithValue("@f5", User.Identity.Name)
+            Else
+                cmdInsertBMI.Parameters.AddWithValue("@f5", "Anonymous")
+            End If
 
-        ' Executes the database record insertion
-        cmdInsertBMI.ExecuteNonQuery()
+            ' Executes the database record insertion
+            cmdInsertBMI.ExecuteNonQuery()
+        End Using
 
         'Displays the ideal BMI table on result after button clicked and form submitted
         Image2.ImageUrl = "~/images/bmi_table.jpg"

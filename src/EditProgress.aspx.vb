@@ -13,42 +13,44 @@ Public Class editProgress
         If Not IsPostBack Then
             Dim con As OleDbConnection
             con = New OleDbConnection(ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-            Dim sql As String
-            sql = "select * from tblProgress where ID = @f1"
+            Using con
+                Dim sql As String
+                sql = "select * from tblProgress where ID = @f1"
 
 
-            Dim cmd As OleDbCommand
-            cmd = New OleDbCommand(sql, con)
-            cmd.CommandType = CommandType.Text
+                Dim cmd As OleDbCommand
+                cmd = New OleDbCommand(sql, con)
+                cmd.CommandType = CommandType.Text
 
-            cmd.Parameters.AddWithValue("@f1", Request.Params("PID"))
+                cmd.Parameters.AddWithValue("@f1", Request.Params("PID"))
 
-            Dim r As OleDbDataReader
+                Dim r As OleDbDataReader
 
-            con.Open()
-            r = cmd.ExecuteReader()
+                con.Open()
+                r = cmd.ExecuteReader()
 
-            If r.HasRows Then
-                r.Read()
-                If Not IsDBNull(r("Title")) Then
-                    txtTitle.Text = r("Title")
+                If r.HasRows Then
+                    r.Read()
+                    If Not IsDBNull(r("Title")) Then
+                        txtTitle.Text = r("Title")
+                    End If
+                    If Not IsDBNull(r("Description")) Then
+                        txtDescription.Text = r("Description")
+                    End If
+                    If Not IsDBNull(r("Picture")) Then
+                        imgPicture.ImageUrl = r("Picture")
+                    End If
+                    If Not IsDBNull(r("Weight")) Then
+                        txtWeight.Text = r("Weight")
+                    End If
+
                 End If
-                If Not IsDBNull(r("Description")) Then
-                    txtDescription.Text = r("Description")
-                End If
-                If Not IsDBNull(r("Picture")) Then
-                    imgPicture.ImageUrl = r("Picture")
-                End If
-                If Not IsDBNull(r("Weight")) Then
-                    txtWeight.Text = r("Weight")
-                End If
 
-            End If
-
-            r.Close()
-            cmd.Dispose()
-            con.Close()
-            con.Dispose()
+                r.Close()
+                cmd.Dispose()
+                con.Close()
+                con.Dispose()
+            End Using
 
         End If
 
@@ -71,36 +73,38 @@ Public Class editProgress
         End If
         Dim con As OleDbConnection
         con = New OleDbConnection(ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-        Dim sql As String
-        If fuPicture.HasFile Then
-            sql = "Update tblProgress set UserID=@f1,UserName=@f2,Title=@f3,Description=@f4,Picture=@f5,Weight=@f6,EntryDate=@f7 where ID = @f8 and UserID = @f9"
-        Else
-            sql = "Update tblProgress set UserID=@f1,UserName=@f2,Title=@f3,Description=@f4,Weight=@f6,EntryDate=@f7 where ID = @f8 and UserID = @f9"
-        End If
+        Using con
+            Dim sql As String
+            If fuPicture.HasFile Then
+                sql = "Update tblProgress set UserID=@f1,UserName=@f2,Title=@f3,Description=@f4,Picture=@f5,Weight=@f6,EntryDate=@f7 where ID = @f8 and UserID = @f9"
+            Else
+                sql = "Update tblProgress set UserID=@f1,UserName=@f2,Title=@f3,Description=@f4,Weight=@f6,EntryDate=@f7 where ID = @f8 and UserID = @f9"
+            End If
 
 
-        Dim cmd As OleDbCommand
-        cmd = New OleDbCommand(sql, con)
-        cmd.CommandType = CommandType.Text
+            Dim cmd As OleDbCommand
+            cmd = New OleDbCommand(sql, con)
+            cmd.CommandType = CommandType.Text
 
-        cmd.Parameters.AddWithValue("@f1", userID)
-        cmd.Parameters.AddWithValue("@f2", User.Identity.Name)
-        cmd.Parameters.AddWithValue("@f3", txtTitle.Text)
-        cmd.Parameters.AddWithValue("@f4", txtDescription.Text)
-        If fuPicture.HasFile Then
-            cmd.Parameters.AddWithValue("@f5", "pictures/" + newImageName)
-        End If
-        cmd.Parameters.AddWithValue("@f6", txtWeight.Text)
-        cmd.Parameters.AddWithValue("@f7", Date.Today)
-        cmd.Parameters.AddWithValue("@f8", Request.Params("PID"))
-        cmd.Parameters.AddWithValue("@f9", userID)
+            cmd.Parameters.AddWithValue("@f1", userID)
+            cmd.Parameters.AddWithValue("@f2", User.Identity.Name)
+            cmd.Parameters.AddWithValue("@f3", txtTitle.Text)
+            cmd.Parameters.AddWithValue("@f4", txtDescription.Text)
+            If fuPicture.HasFile Then
+                cmd.Parameters.AddWithValue("@f5", "pictures/" + newImageName)
+            End If
+            cmd.Parameters.AddWithValue("@f6", txtWeight.Text)
+            cmd.Parameters.AddWithValue("@f7", Date.Today)
+            cmd.Parameters.AddWithValue("@f8", Request.Params("PID"))
+            cmd.Parameters.AddWithValue("@f9", userID)
 
 
-        con.Open()
-        cmd.ExecuteNonQuery()
-        cmd.Dispose()
-        con.Close()
-        con.Dispose()
+            con.Open()
+            cmd.ExecuteNonQuery()
+            cmd.Dispose()
+            con.Close()
+            con.Dispose()
+        End Using
         Response.Redirect("EditProgressConfirmation.aspx")
 
     End Sub

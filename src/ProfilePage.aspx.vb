@@ -16,59 +16,61 @@ Public Class ProfilePage
         'Our ConnectionString property retrieves the connection string from our
         'Web.config file
         Dim myConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
+        Using myConnection
 
-        Dim myCommand As OleDbCommand
-        Dim myDataReader As OleDbDataReader
+            Dim myCommand As OleDbCommand
+            Dim myDataReader As OleDbDataReader
 
-        ' Points are recalculated on every request, postbacks included, while the background
-        ' colour below is set only on first load.
-        Dim mySQL As String
-        ' SUM over no rows still returns one row holding NULL, so a member with no points reaches
-        ' the 0 Points branch.
-        mySQL = "select SUM(Points) as TotalPoints from tblPoints where userID = @f1"
-        myCommand = New OleDbCommand(mySQL, myConnection)
-        myCommand.CommandType = CommandType.Text
-        ' OleDb fills parameters by position, so the @f1 name is only a placeholder.
-        myCommand.Parameters.AddWithValue("@f1", Request.Params("UID"))
-
-        myConnection.Open()
-        myDataReader = myCommand.ExecuteReader()
-
-        If myDataReader.HasRows Then
-            myDataReader.Read()
-
-            If IsDBNull(myDataReader.Item("TotalPoints")) = False Then
-                lblPoints.Text = "This Member has " & myDataReader.Item("TotalPoints") & " Points"
-            End If
-
-            If IsDBNull(myDataReader.Item("TotalPoints")) Then
-                lblPoints.Text = "This Member has 0 Points"
-            End If
-        End If
-
-
-        If Not IsPostBack Then
-            Dim mySQL1 As String
-            mySQL1 = "select * from profiles where UserID = @f1"
-            myCommand = New OleDbCommand(mySQL1, myConnection)
+            ' Points are recalculated on every request, postbacks included, while the background
+            ' colour below is set only on first load.
+            Dim mySQL As String
+            ' SUM over no rows still returns one row holding NULL, so a member with no points reaches
+            ' the 0 Points branch.
+            mySQL = "select SUM(Points) as TotalPoints from tblPoints where userID = @f1"
+            myCommand = New OleDbCommand(mySQL, myConnection)
             myCommand.CommandType = CommandType.Text
+            ' OleDb fills parameters by position, so the @f1 name is only a placeholder.
             myCommand.Parameters.AddWithValue("@f1", Request.Params("UID"))
-            myDataReader = myCommand.ExecuteReader()
 
+            myConnection.Open()
+            myDataReader = myCommand.ExecuteReader()
 
             If myDataReader.HasRows Then
                 myDataReader.Read()
 
-                If IsDBNull(myDataReader.Item("bgColor")) = False Then
-                    Dim bgColor As String = ToCssColor(myDataReader.Item("bgColor"))
-                    If bgColor <> "" Then
-                        ProfileDIV.Style("background-color") = bgColor
-                    End If
+                If IsDBNull(myDataReader.Item("TotalPoints")) = False Then
+                    lblPoints.Text = "This Member has " & myDataReader.Item("TotalPoints") & " Points"
+                End If
+
+                If IsDBNull(myDataReader.Item("TotalPoints")) Then
+                    lblPoints.Text = "This Member has 0 Points"
                 End If
             End If
 
-            myConnection.Close()
-        End If
+
+            If Not IsPostBack Then
+                Dim mySQL1 As String
+                mySQL1 = "select * from profiles where UserID = @f1"
+                myCommand = New OleDbCommand(mySQL1, myConnection)
+                myCommand.CommandType = CommandType.Text
+                myCommand.Parameters.AddWithValue("@f1", Request.Params("UID"))
+                myDataReader = myCommand.ExecuteReader()
+
+
+                If myDataReader.HasRows Then
+                    myDataReader.Read()
+
+                    If IsDBNull(myDataReader.Item("bgColor")) = False Then
+                        Dim bgColor As String = ToCssColor(myDataReader.Item("bgColor"))
+                        If bgColor <> "" Then
+                            ProfileDIV.Style("background-color") = bgColor
+                        End If
+                    End If
+                End If
+
+                myConnection.Close()
+            End If
+        End Using
 
         ' In VB, comparing Nothing with "" is True, so a missing UID and an empty UID both skip
         ' the chart.
@@ -85,9 +87,8 @@ Public Class ProfilePage
             Dim days(data.Rows.Count - 1) As String
             Dim pointsArray(data.Rows.Count - 1) As Decimal
             For i As Integer = 0 To data.Rows.Count - 1
-                ' Keeps the first ten characters of the culture-formatted entry date to drop the
-                ' time; a shorter string throws.
-                days(i) = data.Rows(i)(1).ToString().Substring(0, 10)
+                ' The entry date in the culture's short date format, without the time.
+                days(i) = CDate(data.Rows(i)(1)).ToShortDateString()
                 ' The text is converted implicitly to Decimal under the current culture; a
                 ' non-numeric value throws.
                 pointsArray(i) = data.Rows(i)(0).ToString()

@@ -21,7 +21,7 @@ Public Class ProgressHistory
 
 
             For i As Integer = 0 To dt.Rows.Count - 1
-                days(i) = dt.Rows(i).Item(1).ToString().Substring(0, 10)
+                days(i) = CDate(dt.Rows(i).Item(1)).ToShortDateString()
                 weightprogress(i) = CDec(dt.Rows(i).Item(0).ToString())
             Next
 

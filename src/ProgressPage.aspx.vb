@@ -9,25 +9,27 @@ Public Class ProgressPage
         If Not IsPostBack Then
 
             Dim ConnectionLFat As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-            ConnectionLFat.Open()
-            Dim SQLString As String = "select * from tblProgressLikes where ProgressID = @f1 and wlUsername = @f2"
+            Using ConnectionLFat
+                ConnectionLFat.Open()
+                Dim SQLString As String = "select * from tblProgressLikes where ProgressID = @f1 and wlUsername = @f2"
 
-            Dim sqlCommandSearchLike As New OleDb.OleDbCommand(SQLString, ConnectionLFat)
-            sqlCommandSearchLike.CommandType = CommandType.Text
-            sqlCommandSearchLike.Parameters.AddWithValue("@f1", Request.Params("PID"))
-            sqlCommandSearchLike.Parameters.AddWithValue("@f2", Page.User.Identity.Name)
-            Dim LDReader As OleDb.OleDbDataReader
-            LDReader = sqlCommandSearchLike.ExecuteReader
+                Dim sqlCommandSearchLike As New OleDb.OleDbCommand(SQLString, ConnectionLFat)
+                sqlCommandSearchLike.CommandType = CommandType.Text
+                sqlCommandSearchLike.Parameters.AddWithValue("@f1", Request.Params("PID"))
+                sqlCommandSearchLike.Parameters.AddWithValue("@f2", Page.User.Identity.Name)
+                Dim LDReader As OleDb.OleDbDataReader
+                LDReader = sqlCommandSearchLike.ExecuteReader
 
-            If LDReader.HasRows = True Then
-                'display image showing that user liked this img
-                imgBtnLike.Visible = False
-                imgYouLike.Visible = True
-            Else
-                'otherwise the user hasnt liked this image yet, display like btn
-                imgBtnLike.Visible = True
-                imgYouLike.Visible = False
-            End If
+                If LDReader.HasRows = True Then
+                    'display image showing that user liked this img
+                    imgBtnLike.Visible = False
+                    imgYouLike.Visible = True
+                Else
+                    'otherwise the user hasnt liked this image yet, display like btn
+                    imgBtnLike.Visible = True
+                    imgYouLike.Visible = False
+                End If
+            End Using
         End If
         '***********************************************
         ' Check For Query String...Start
@@ -39,35 +41,37 @@ Public Class ProgressPage
 
             'set up ADO and verify QueryString
             Dim ConnectionLFat As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-            Dim SQLString As String = "select * from tblComments where Progress_FKID = @f1"
-            Dim sqlCommand1 As New OleDb.OleDbCommand(SQLString, ConnectionLFat)
-            sqlCommand1.CommandType = CommandType.Text
-            sqlCommand1.Parameters.AddWithValue("@f1", Request.Params("PID"))
-            ConnectionLFat.Open()
-            Dim LDReader As OleDb.OleDbDataReader
-            LDReader = sqlCommand1.ExecuteReader
+            Using ConnectionLFat
+                Dim SQLString As String = "select * from tblComments where Progress_FKID = @f1"
+                Dim sqlCommand1 As New OleDb.OleDbCommand(SQLString, ConnectionLFat)
+                sqlCommand1.CommandType = CommandType.Text
+                sqlCommand1.Parameters.AddWithValue("@f1", Request.Params("PID"))
+                ConnectionLFat.Open()
+                Dim LDReader As OleDb.OleDbDataReader
+                LDReader = sqlCommand1.ExecuteReader
 
-            'bind results
-            grdComments.DataSource = LDReader
-            grdComments.DataBind()
+                'bind results
+                grdComments.DataSource = LDReader
+                grdComments.DataBind()
 
 
-            '*************************
-            ' Add Number of views
-            '*************************
-            Dim SQLstringViews As String = "insert into tblProgressViews (wlUserName, Progress_FKID) values (@f1, @f2)"
+                '*************************
+                ' Add Number of views
+                '*************************
+                Dim SQLstringViews As String = "insert into tblProgressViews (wlUserName, Progress_FKID) values (@f1, @f2)"
 
-            Dim sqlViewsCommand As New OleDb.OleDbCommand(SQLstringViews, ConnectionLFat)
-            sqlViewsCommand.CommandType = CommandType.Text
+                Dim sqlViewsCommand As New OleDb.OleDbCommand(SQLstringViews, ConnectionLFat)
+                sqlViewsCommand.CommandType = CommandType.Text
 
-            If Page.User.Identity.IsAuthenticated Then
-                sqlViewsCommand.Parameters.AddWithValue("@f1", User.Identity.Name)
-            Else
-                sqlViewsCommand.Parameters.AddWithValue("@f1", "Anonymous")
-            End If
+                If Page.User.Identity.IsAuthenticated Then
+                    sqlViewsCommand.Parameters.AddWithValue("@f1", User.Identity.Name)
+                Else
+                    sqlViewsCommand.Parameters.AddWithValue("@f1", "Anonymous")
+                End If
 
-            sqlViewsCommand.Parameters.AddWithValue("@f1", Request.Params("PID"))
-            sqlViewsCommand.ExecuteNonQuery()
+                sqlViewsCommand.Parameters.AddWithValue("@f1", Request.Params("PID"))
+                sqlViewsCommand.ExecuteNonQuery()
+            End Using
             '*************************        
         End If
         '***********************************************
@@ -96,53 +100,57 @@ Public Class ProgressPage
 
         'Display AVG RATING HERE
         Dim Connection As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-        Dim SQLString4 As String = "select * from AvgProgressRating where ProgressID = @f1"
+        Using Connection
+            Dim SQLString4 As String = "select * from AvgProgressRating where ProgressID = @f1"
 
-        Dim sqlCommand4 As New OleDb.OleDbCommand(SQLString4, Connection)
-        sqlCommand4.CommandType = CommandType.Text
-        sqlCommand4.Parameters.AddWithValue("@f1", Request.Params("PID"))
-        Connection.Open()
-        Dim RatingReader As OleDb.OleDbDataReader
-        RatingReader = sqlCommand4.ExecuteReader
+            Dim sqlCommand4 As New OleDb.OleDbCommand(SQLString4, Connection)
+            sqlCommand4.CommandType = CommandType.Text
+            sqlCommand4.Parameters.AddWithValue("@f1", Request.Params("PID"))
+            Connection.Open()
+            Dim RatingReader As OleDb.OleDbDataReader
+            RatingReader = sqlCommand4.ExecuteReader
 
-        If RatingReader.HasRows = True Then
-            RatingReader.Read()
-            If Not IsDBNull(RatingReader("AvgRating")) Then
-                rtAverage.CurrentRating = CInt(RatingReader("AvgRating"))
+            If RatingReader.HasRows = True Then
+                RatingReader.Read()
+                If Not IsDBNull(RatingReader("AvgRating")) Then
+                    rtAverage.CurrentRating = CInt(RatingReader("AvgRating"))
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     Protected Sub btnAddComment_Click(sender As Object, e As EventArgs) Handles btnAddComment.Click
 
         Dim ConnectionComment As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-        Dim SQLstringComment As String = "Insert into tblComments(Addedby,Title,Details,DateAdded,Progress_FKID) Values (@f1,@f2,@f3,@f4,@f5)"
+        Using ConnectionComment
+            Dim SQLstringComment As String = "Insert into tblComments(Addedby,Title,Details,DateAdded,Progress_FKID) Values (@f1,@f2,@f3,@f4,@f5)"
 
-        Dim sqlCmmentCom As New OleDb.OleDbCommand(SQLstringComment, ConnectionComment)
-        sqlCmmentCom.CommandType = CommandType.Text
+            Dim sqlCmmentCom As New OleDb.OleDbCommand(SQLstringComment, ConnectionComment)
+            sqlCmmentCom.CommandType = CommandType.Text
 
-        sqlCmmentCom.Parameters.AddWithValue("@f1", Page.User.Identity.Name)
-        sqlCmmentCom.Parameters.AddWithValue("@f2", txtCTitle.Text)
-        sqlCmmentCom.Parameters.AddWithValue("@f3", txtComment.Text)
-        sqlCmmentCom.Parameters.AddWithValue("@f4", System.DateTime.Today)
-        sqlCmmentCom.Parameters.AddWithValue("@f5", Request.Params("PID"))
-        ConnectionComment.Open()
-        sqlCmmentCom.ExecuteNonQuery()
+            sqlCmmentCom.Parameters.AddWithValue("@f1", Page.User.Identity.Name)
+            sqlCmmentCom.Parameters.AddWithValue("@f2", txtCTitle.Text)
+            sqlCmmentCom.Parameters.AddWithValue("@f3", txtComment.Text)
+            sqlCmmentCom.Parameters.AddWithValue("@f4", System.DateTime.Today)
+            sqlCmmentCom.Parameters.AddWithValue("@f5", Request.Params("PID"))
+            ConnectionComment.Open()
+            sqlCmmentCom.ExecuteNonQuery()
 
-        '*********************************************
-        'DISPLAY COMMENTS
-        '*********************************************
-        Dim SQLString As String = "select * from tblComments where Progress_FKID = @f1"
+            '*********************************************
+            'DISPLAY COMMENTS
+            '*********************************************
+            Dim SQLString As String = "select * from tblComments where Progress_FKID = @f1"
 
-        Dim sqlCommand1 As New OleDb.OleDbCommand(SQLString, ConnectionComment)
-        sqlCommand1.CommandType = CommandType.Text
-        sqlCommand1.Parameters.AddWithValue("@f1", Request.Params("PID"))
-        Dim LDReader As OleDb.OleDbDataReader
-        LDReader = sqlCommand1.ExecuteReader
+            Dim sqlCommand1 As New OleDb.OleDbCommand(SQLString, ConnectionComment)
+            sqlCommand1.CommandType = CommandType.Text
+            sqlCommand1.Parameters.AddWithValue("@f1", Request.Params("PID"))
+            Dim LDReader As OleDb.OleDbDataReader
+            LDReader = sqlCommand1.ExecuteReader
 
-        'bind results
-        grdComments.DataSource = LDReader
-        grdComments.DataBind()
+            'bind results
+            grdComments.DataSource = LDReader
+            grdComments.DataBind()
+        End Using
 
         'Clear Form
         txtCTitle.Text = ""
@@ -154,49 +162,52 @@ Public Class ProgressPage
     Protected Sub btnTagProgress_Click(sender As Object, e As EventArgs) Handles btnTagProgress.Click
 
         Dim ConnectionTags As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-        Dim SQLstringTags As String = "Insert into tblTagsProgressJunction(Progress_FKID,Tag_FKID) Values (@f1,@f2)"
-        ConnectionTags.Open()
+        Using ConnectionTags
+            Dim SQLstringTags As String = "Insert into tblTagsProgressJunction(Progress_FKID,Tag_FKID) Values (@f1,@f2)"
+            ConnectionTags.Open()
 
-        For Each item As ListItem In cbTags.Items
-            If item.Selected = True Then
+            For Each item As ListItem In cbTags.Items
+                If item.Selected = True Then
+
+                    Dim sqlCmmentTags As New OleDb.OleDbCommand(SQLstringTags, ConnectionTags)
+                    sqlCmmentTags.CommandType = CommandType.Text
+                    sqlCmmentTags.Parameters.AddWithValue("@f1", Request.Params("PID"))
+                    sqlCmmentTags.Parameters.AddWithValue("@f2", item.Value)
+                    sqlCmmentTags.ExecuteNonQuery()
+
+                End If
+            Next
+
+            'Add custom Tags
+            If txtNewTags.Text = "" Then
+                Exit Sub
+            End If
+
+            Dim NewTags() = txtNewTags.Text.Split(","c)
+
+            For Each AddTag As String In NewTags
+
+                Dim SQLstringNewTags As String = "insert into tblTags (Tag) values (@f1)"
+                Dim sqlCmmentNewTags As New OleDb.OleDbCommand(SQLstringNewTags, ConnectionTags)
+                sqlCmmentNewTags.CommandType = CommandType.Text
+                sqlCmmentNewTags.Parameters.AddWithValue("@f1", AddTag)
+                sqlCmmentNewTags.ExecuteNonQuery()
+
+                Dim commandsNew As New OleDb.OleDbCommand("select top 1 ID from tblTags order by ID Desc", ConnectionTags)
+                Dim NewTagID As OleDb.OleDbDataReader
+                NewTagID = commandsNew.ExecuteReader
+                NewTagID.Read()
+                Dim NewID = NewTagID.GetValue(0)
+                NewTagID.Close()
 
                 Dim sqlCmmentTags As New OleDb.OleDbCommand(SQLstringTags, ConnectionTags)
                 sqlCmmentTags.CommandType = CommandType.Text
                 sqlCmmentTags.Parameters.AddWithValue("@f1", Request.Params("PID"))
-                sqlCmmentTags.Parameters.AddWithValue("@f2", item.Value)
+                sqlCmmentTags.Parameters.AddWithValue("@f2", NewID)
                 sqlCmmentTags.ExecuteNonQuery()
 
-            End If
-        Next
-
-        'Add custom Tags
-        If txtNewTags.Text = "" Then
-            Exit Sub
-        End If
-
-        Dim NewTags() = txtNewTags.Text.Split(","c)
-
-        For Each AddTag As String In NewTags
-
-            Dim SQLstringNewTags As String = "insert into tblTags (Tag) values (@f1)"
-            Dim sqlCmmentNewTags As New OleDb.OleDbCommand(SQLstringNewTags, ConnectionTags)
-            sqlCmmentNewTags.CommandType = CommandType.Text
-            sqlCmmentNewTags.Parameters.AddWithValue("@f1", AddTag)
-            sqlCmmentNewTags.ExecuteNonQuery()
-
-            Dim commandsNew As New OleDb.OleDbCommand("select top 1 ID from tblTags order by ID Desc", ConnectionTags)
-            Dim NewTagID As OleDb.OleDbDataReader
-            NewTagID = commandsNew.ExecuteReader
-            NewTagID.Read()
-            Dim NewID = NewTagID.GetValue(0)
-
-            Dim sqlCmmentTags As New OleDb.OleDbCommand(SQLstringTags, ConnectionTags)
-            sqlCmmentTags.CommandType = CommandType.Text
-            sqlCmmentTags.Parameters.AddWithValue("@f1", Request.Params("PID"))
-            sqlCmmentTags.Parameters.AddWithValue("@f2", NewID)
-            sqlCmmentTags.ExecuteNonQuery()
-
-        Next
+            Next
+        End Using
 
 
     End Sub
@@ -204,26 +215,28 @@ Public Class ProgressPage
     Protected Sub btnSaveRating_Click(sender As Object, e As EventArgs) Handles btnSaveRating.Click
 
         Dim ConnectionSave As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-        Dim SQLstringSave1, SQLstringSave2 As String
+        Using ConnectionSave
+            Dim SQLstringSave1, SQLstringSave2 As String
 
-        ConnectionSave.Open()
+            ConnectionSave.Open()
 
-        SQLstringSave2 = "delete from tblProgressRating where ProgressID=@f1 and wlUserName = @f2"
+            SQLstringSave2 = "delete from tblProgressRating where ProgressID=@f1 and wlUserName = @f2"
 
-        Dim sqlSaveCom1 As New OleDb.OleDbCommand(SQLstringSave2, ConnectionSave)
-        sqlSaveCom1.Parameters.AddWithValue("@f1", Request.Params("PID"))
-        sqlSaveCom1.Parameters.AddWithValue("@f2", User.Identity.Name)
+            Dim sqlSaveCom1 As New OleDb.OleDbCommand(SQLstringSave2, ConnectionSave)
+            sqlSaveCom1.Parameters.AddWithValue("@f1", Request.Params("PID"))
+            sqlSaveCom1.Parameters.AddWithValue("@f2", User.Identity.Name)
 
-        sqlSaveCom1.ExecuteNonQuery()
+            sqlSaveCom1.ExecuteNonQuery()
 
-        SQLstringSave1 = "insert into tblProgressRating (ProgressID, wlUserName, Rating) values (@f1,@f2, @f3)"
+            SQLstringSave1 = "insert into tblProgressRating (ProgressID, wlUserName, Rating) values (@f1,@f2, @f3)"
 
-        Dim sqlSaveCom As New OleDb.OleDbCommand(SQLstringSave1, ConnectionSave)
-        sqlSaveCom.Parameters.AddWithValue("@f1", Request.Params("PID"))
-        sqlSaveCom.Parameters.AddWithValue("@f2", User.Identity.Name)
-        sqlSaveCom.Parameters.AddWithValue("@f3", rtProgress.CurrentRating)
+            Dim sqlSaveCom As New OleDb.OleDbCommand(SQLstringSave1, ConnectionSave)
+            sqlSaveCom.Parameters.AddWithValue("@f1", Request.Params("PID"))
+            sqlSaveCom.Parameters.AddWithValue("@f2", User.Identity.Name)
+            sqlSaveCom.Parameters.AddWithValue("@f3", rtProgress.CurrentRating)
 
-        sqlSaveCom.ExecuteNonQuery()
+            sqlSaveCom.ExecuteNonQuery()
+        End Using
         lblRatingResult.Text = "Thank You for Adding your Rating!"
 
     End Sub
@@ -232,14 +245,16 @@ Public Class ProgressPage
     Protected Sub ImageButton1_Click(sender As Object, e As ImageClickEventArgs) Handles imgBtnLike.Click
 
         Dim ConnectionLike As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
-        Dim SQLstringLike As String = "Insert into tblProgressLikes(ProgressID, wlUserName) Values (@f1,@f2)"
+        Using ConnectionLike
+            Dim SQLstringLike As String = "Insert into tblProgressLikes(ProgressID, wlUserName) Values (@f1,@f2)"
 
-        Dim sqlCmmentLi As New OleDb.OleDbCommand(SQLstringLike, ConnectionLike)
-        sqlCmmentLi.CommandType = CommandType.Text
-        sqlCmmentLi.Parameters.AddWithValue("@f1", Request.Params("PID"))
-        sqlCmmentLi.Parameters.AddWithValue("@f2", User.Identity.Name)
-        ConnectionLike.Open()
-        sqlCmmentLi.ExecuteNonQuery()
+            Dim sqlCmmentLi As New OleDb.OleDbCommand(SQLstringLike, ConnectionLike)
+            sqlCmmentLi.CommandType = CommandType.Text
+            sqlCmmentLi.Parameters.AddWithValue("@f1", Request.Params("PID"))
+            sqlCmmentLi.Parameters.AddWithValue("@f2", User.Identity.Name)
+            ConnectionLike.Open()
+            sqlCmmentLi.ExecuteNonQuery()
+        End Using
 
 
         'change image

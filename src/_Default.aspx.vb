@@ -54,8 +54,11 @@ Public Class _Default
             End If
         Next
 
-        'Determine the font size step size
-        Dim [step] As Decimal = ((max - min) + 1) / Convert.ToDecimal(sizes.Length)
+        'Determine the font size step size (with no counted tags min is still above max)
+        Dim [step] As Decimal = If(max < min, 1D, ((max - min) + 1) / Convert.ToDecimal(sizes.Length))
+
+        'Build the cloud anew, as the label keeps the last one in view state on a postback
+        CloudMarkup.Text = ""
 
         'Create a label for each tag
         For Each dr As DataRowView In dvTags
@@ -67,7 +70,7 @@ Public Class _Default
                 Dim sizeIndex As Integer = Convert.ToInt32(Math.Truncate((count - min) / [step]))
 
                 'Add markup into the CloudMarkup Label
-                CloudMarkup.Text &= String.Format("<a href=""{0}"" style=""font-size:{1};"">{2}</a>{3}", Me.Page.ResolveUrl(String.Format("~/Default.aspx?Tag={0}", dr("Tag").ToString())), sizes(sizeIndex), dr("Tag").ToString(), " ")
+                CloudMarkup.Text &= String.Format("<a href=""{0}"" style=""font-size:{1};"">{2}</a>{3}", Me.Page.ResolveUrl(String.Format("~/Default.aspx?Tag={0}", HttpUtility.UrlEncode(dr("Tag").ToString()))), sizes(sizeIndex), HttpUtility.HtmlEncode(dr("Tag").ToString()), " ")
             End If
 
         Next
@@ -77,7 +80,7 @@ Public Class _Default
     Protected Sub btnSearch_Click(sender As Object, e As EventArgs) Handles btnSearch.Click
         Dim Query As String = txtSearch.Text
 
-        Response.Redirect("results.aspx?Query=" + Query)
+        Response.Redirect("results.aspx?Query=" + HttpUtility.UrlEncode(Query))
     End Sub
 
 End Class

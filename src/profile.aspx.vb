@@ -14,86 +14,88 @@ Public Class profile
         ' through view state.
         If Not IsPostBack Then
             Dim myConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
+            Using myConnection
 
-            Dim myCommand As OleDbCommand
-            Dim myDataReader As OleDbDataReader
+                Dim myCommand As OleDbCommand
+                Dim myDataReader As OleDbDataReader
 
-            Dim mySQL As String
-            mySQL = "select * from profiles where wlUsername = @f1"
-            myCommand = New OleDbCommand(mySQL, myConnection)
-            myCommand.CommandType = CommandType.Text
-            ' OleDb binds parameters by position, not by name, so @f1 only marks the slot this
-            ' value fills.
-            myCommand.Parameters.AddWithValue("@f1", User.Identity.Name)
+                Dim mySQL As String
+                mySQL = "select * from profiles where wlUsername = @f1"
+                myCommand = New OleDbCommand(mySQL, myConnection)
+                myCommand.CommandType = CommandType.Text
+                ' OleDb binds parameters by position, not by name, so @f1 only marks the slot this
+                ' value fills.
+                myCommand.Parameters.AddWithValue("@f1", User.Identity.Name)
 
-            myConnection.Open()
-            myDataReader = myCommand.ExecuteReader()
+                myConnection.Open()
+                myDataReader = myCommand.ExecuteReader()
 
-            ' Only the first matching row is read; with no row, every field keeps its markup
-            ' default.
-            If myDataReader.HasRows Then
-                myDataReader.Read()
+                ' Only the first matching row is read; with no row, every field keeps its markup
+                ' default.
+                If myDataReader.HasRows Then
+                    myDataReader.Read()
 
-                If IsDBNull(myDataReader.Item("Name")) = False Then
-                    lblNames.Text = myDataReader.Item("Name")
-                End If
-
-                If IsDBNull(myDataReader.Item("Age")) = False Then
-                    lblAge.Text = myDataReader.Item("Age")
-                End If
-
-                If IsDBNull(myDataReader.Item("Sex")) = False Then
-                    ' The stored Sex value must match one of the list items' values, or setting
-                    ' SelectedValue throws.
-                    cblGender.SelectedValue = myDataReader.Item("Sex")
-                End If
-
-                If IsDBNull(myDataReader.Item("Picture")) = False Then
-                    imgMyPicture.ImageUrl = myDataReader.Item("Picture")
-                End If
-
-                If IsDBNull(myDataReader.Item("Description")) = False Then
-                    lblDescription.Text = myDataReader.Item("Description")
-                End If
-
-
-                If IsDBNull(myDataReader.Item("Location")) = False Then
-                    lblLocation.Text = myDataReader.Item("Location")
-                End If
-
-                If IsDBNull(myDataReader.Item("Weight")) = False Then
-                    lblWeight.Text = myDataReader.Item("Weight")
-                End If
-
-                If IsDBNull(myDataReader.Item("Height")) = False Then
-                    lblHeight.Text = myDataReader.Item("Height")
-                End If
-
-                If IsDBNull(myDataReader.Item("targetWeight")) = False Then
-                    lblTargetWeight.Text = myDataReader.Item("targetWeight")
-                End If
-
-                If IsDBNull(myDataReader.Item("emailAddress")) = False Then
-                    lblEmail.Text = myDataReader.Item("emailAddress")
-                End If
-
-                If IsDBNull(myDataReader.Item("Website")) = False Then
-                    lblWebsite.Text = myDataReader.Item("Website")
-                End If
-
-                ' The raw stored text is shown here, but only a colour that parses is applied to
-                ' the background below.
-                If IsDBNull(myDataReader.Item("bgColor")) = False Then
-                    lblbgColor.Text = myDataReader.Item("bgColor")
-                End If
-                If IsDBNull(myDataReader.Item("bgColor")) = False Then
-                    Dim bgColor As String = ToCssColor(myDataReader.Item("bgColor"))
-                    If bgColor <> "" Then
-                        ProfileDIV.Style("background-color") = bgColor
+                    If IsDBNull(myDataReader.Item("Name")) = False Then
+                        lblNames.Text = myDataReader.Item("Name")
                     End If
-                End If
 
-            End If
+                    If IsDBNull(myDataReader.Item("Age")) = False Then
+                        lblAge.Text = myDataReader.Item("Age")
+                    End If
+
+                    If IsDBNull(myDataReader.Item("Sex")) = False Then
+                        ' The stored Sex value must match one of the list items' values, or setting
+                        ' SelectedValue throws.
+                        cblGender.SelectedValue = myDataReader.Item("Sex")
+                    End If
+
+                    If IsDBNull(myDataReader.Item("Picture")) = False Then
+                        imgMyPicture.ImageUrl = myDataReader.Item("Picture")
+                    End If
+
+                    If IsDBNull(myDataReader.Item("Description")) = False Then
+                        lblDescription.Text = myDataReader.Item("Description")
+                    End If
+
+
+                    If IsDBNull(myDataReader.Item("Location")) = False Then
+                        lblLocation.Text = myDataReader.Item("Location")
+                    End If
+
+                    If IsDBNull(myDataReader.Item("Weight")) = False Then
+                        lblWeight.Text = myDataReader.Item("Weight")
+                    End If
+
+                    If IsDBNull(myDataReader.Item("Height")) = False Then
+                        lblHeight.Text = myDataReader.Item("Height")
+                    End If
+
+                    If IsDBNull(myDataReader.Item("targetWeight")) = False Then
+                        lblTargetWeight.Text = myDataReader.Item("targetWeight")
+                    End If
+
+                    If IsDBNull(myDataReader.Item("emailAddress")) = False Then
+                        lblEmail.Text = myDataReader.Item("emailAddress")
+                    End If
+
+                    If IsDBNull(myDataReader.Item("Website")) = False Then
+                        lblWebsite.Text = myDataReader.Item("Website")
+                    End If
+
+                    ' The raw stored text is shown here, but only a colour that parses is applied to
+                    ' the background below.
+                    If IsDBNull(myDataReader.Item("bgColor")) = False Then
+                        lblbgColor.Text = myDataReader.Item("bgColor")
+                    End If
+                    If IsDBNull(myDataReader.Item("bgColor")) = False Then
+                        Dim bgColor As String = ToCssColor(myDataReader.Item("bgColor"))
+                        If bgColor <> "" Then
+                            ProfileDIV.Style("background-color") = bgColor
+                        End If
+                    End If
+
+                End If
+            End Using
         End If
     End Sub
 

@@ -45,6 +45,7 @@ Public Class ArticleTests
         Dim other As New Browser(site)
         other.SignUp(Browser.NewName())
         Assert.DoesNotContain(diet, other.Get("myArticles.aspx").Text)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>
@@ -71,10 +72,11 @@ Public Class ArticleTests
         Assert.Contains(name & " Nice read Thanks for this", commented.Text)
         Assert.Equal(Views(page), Views(commented))
         Assert.Contains("Nice read Thanks for this", New Browser(site).Get("ArticleDetail.aspx?AID=" & id).Text)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>
-    Public Sub EditingSavesTheChangesAndKeepsTheCategory()
+    Public Sub EditingSavesTheChangesAndKeepsTheCategoryAndPicture()
         Dim writer As New Browser(site)
         writer.SignUp(Browser.NewName())
         Dim title As String = "Edit " & Browser.NewName()
@@ -82,7 +84,8 @@ Public Class ArticleTests
 
         Dim form As WebPage = writer.Get("EditArticle.aspx?ID=" & id)
         Assert.Contains("value=""" & title & """", form.Html)
-        Dim done As WebPage = writer.PostBack(form, "btnUpdateArticle", New Dictionary(Of String, String) From {{"txtTitle", title & " v2"}})
+        Dim done As WebPage = writer.PostBack(form, "btnUpdateArticle", New Dictionary(Of String, String) From {{"txtTitle", title & " v2"}},
+                                              New Dictionary(Of String, Byte()) From {{"fuPicture", Text.Encoding.ASCII.GetBytes("picture of " & title)}})
         Assert.EndsWith("/EditArticleConfirmation.aspx", done.Url.AbsolutePath)
         Assert.Contains("myArticles.aspx", done.Html)
 
@@ -90,6 +93,13 @@ Public Class ArticleTests
         Assert.Contains(title & " v2", read.Text)
         Assert.Contains("Category Motivation", read.Text)
         Assert.Contains("Details of " & title, read.Text)
+
+        ' Saving again without a new upload keeps the uploaded picture.
+        Dim picture As String = Regex.Match(read.Html, "pictures/[-0-9a-f]+\.jpg").Value
+        Assert.Equal("picture of " & title, writer.Get(picture).Html)
+        writer.PostBack(writer.Get("EditArticle.aspx?ID=" & id), "btnUpdateArticle")
+        Assert.Contains(picture, New Browser(site).Get("ArticleDetail.aspx?AID=" & id).Html)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>

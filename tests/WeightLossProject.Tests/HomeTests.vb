@@ -44,6 +44,8 @@ Public Class HomeTests
         Assert.Matches("ProfilePage\.aspx\?UID=[-0-9a-f]+"">m", Row(home, id))
         Assert.Matches("<img [^>]*src=""pictures/[-0-9a-f]+\.jpg""", Row(home, id))
         Assert.Equal("0", Cells(home, id).Last()) ' no comments yet: none, not one
+        ' A postback, here the slideshow's Next button, builds the cloud anew, not onto the last one.
+        Assert.Single(Regex.Matches(New Browser(site).PostBack(home, "btnNext").Html, "Tag=Running"""))
     End Sub
 
     <Fact>

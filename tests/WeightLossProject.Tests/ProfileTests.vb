@@ -58,6 +58,7 @@ Public Class ProfileTests
         Assert.Contains("New Zealand", again.Text)
         Assert.Contains("src=""" & picture & """", again.Html)
         Assert.Contains("background-color:LightPink;", again.Html)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>
@@ -94,6 +95,7 @@ Public Class ProfileTests
         Assert.Contains(">87.5<", chart)
         Assert.Contains(">86<", chart)
         Assert.Contains("href=""ProgressHistory.aspx?UID=" & uid & """", page.Html)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     ''' <summary>The newest tblBMI row as "Height|Weight|BMI|UserName", read from the site copy's database.</summary>
@@ -131,6 +133,8 @@ Public Class ProfileTests
         Assert.Equal("2.0|100.0|25.0|Anonymous", LastBmiRow())
 
         Assert.Contains("You are Overweight!", Bmi(visitor, "101", "2").Text)
+        Bmi(visitor, "seventy", "1.75") ' a weight that is no number fails, and leaves no connection open
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>

@@ -7,11 +7,11 @@ Public Class ProgressTests
     End Sub
 
     ''' <summary>A new member with one entry, on that entry's page.</summary>
-    Private Function MemberWithEntry(ByRef b As Browser, ByRef title As String) As WebPage
+    Private Function MemberWithEntry(ByRef b As Browser, ByRef title As String, Optional ByVal picture As Byte() = Nothing) As WebPage
         b = New Browser(site)
         b.SignUp(Browser.NewName())
         title = "Entry " & Browser.NewName()
-        b.AddProgress(title, "80")
+        b.AddProgress(title, "80", picture)
         Return b.Get("ProgressPage.aspx?PID=" & Regex.Match(b.Get("myProgress.aspx").Html, "PID=(\d+)").Groups(1).Value)
     End Function
 
@@ -32,12 +32,18 @@ Public Class ProgressTests
         Assert.Equal("picture of " & title, b.Get(Picture(mine)).Html)
         Dim uid As String = Regex.Match(mine.Html, "ProgressHistory\.aspx\?UID=([\w-]+)").Groups(1).Value
         Assert.Contains("This Member has 5 Points", b.Get("ProfilePage.aspx?UID=" & uid).Text)
+
+        ' Without an upload the entry shows the blank picture, not a file that was never saved.
+        Dim plain As Match = Regex.Match(MemberWithEntry(b, title).Html, "<img src=""([^""]+\.jpg)"" style=""width:200px;")
+        Assert.True(plain.Success)
+        Assert.Equal(HttpStatusCode.OK, b.Get(plain.Groups(1).Value).Status)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>
     Public Sub EditingKeepsThePictureUnlessANewOneIsUploaded()
         Dim b As Browser = Nothing, title As String = Nothing
-        Dim pid As String = Regex.Match(MemberWithEntry(b, title).Url.Query, "\d+").Value
+        Dim pid As String = Regex.Match(MemberWithEntry(b, title, {1, 2, 3}).Url.Query, "\d+").Value
         Dim form As WebPage = b.Get("EditProgress.aspx?PID=" & pid)
         Dim before As String = Picture(form)
         Assert.Contains(title, form.Html)
@@ -53,6 +59,7 @@ Public Class ProgressTests
         Dim after As String = Picture(b.Get("ProgressPage.aspx?PID=" & pid))
         Assert.NotEqual(before, after)
         Assert.Equal("new " & title, b.Get(after).Html)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>
@@ -72,6 +79,7 @@ Public Class ProgressTests
         Dim note As String = "Well done " & Browser.NewName()
         Assert.Contains(note, b.PostBack(page, "btnAddComment", New Dictionary(Of String, String) From {{"txtCTitle", "Nice"}, {"txtComment", note}}).Text)
         Assert.Contains(note, New Browser(site).Get(page.Url.PathAndQuery).Text)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>
@@ -82,6 +90,7 @@ Public Class ProgressTests
         Assert.Contains("Thank You for Adding your Rating!", page.Text)
         Assert.Equal(HttpStatusCode.OK, b.PostBack(page, "btnSaveRating", New Dictionary(Of String, String) From {{"rtProgress", "4"}}).Status)
         Assert.Matches("id=""[^""]*rtAverage"" title=""4 of 5""", b.Get(page.Url.PathAndQuery).Html)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>
@@ -93,6 +102,7 @@ Public Class ProgressTests
         Assert.Equal(HttpStatusCode.OK, again.Status)
         Assert.Contains("imgYouLike", again.Html)
         Assert.DoesNotContain("imgBtnLike", again.Html)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>
@@ -100,13 +110,16 @@ Public Class ProgressTests
         Dim b As Browser = Nothing, title As String = Nothing
         Dim page As WebPage = MemberWithEntry(b, title)
         Dim gym As Match = Regex.Match(page.Html, "name=""[^""]*(cbTags\$\d+)"" value=""(\d+)"" />\s*<label[^>]*>Gym</label>")
-        Dim newTag As String = "Tag" & Browser.NewName()
+        Dim newTag As String = "Fish & chips " & Browser.NewName()
         page = b.PostBack(page, "btnTagProgress", New Dictionary(Of String, String) From {{gym.Groups(1).Value, gym.Groups(2).Value}, {"txtNewTags", newTag}})
         ' The next view (which counts itself) still gets to write.
         Assert.Equal(HttpStatusCode.OK, b.Get(page.Url.PathAndQuery).Status)
         Assert.Contains(title, b.Get("Default.aspx?Tag=Gym").Text)
-        Assert.Contains(title, b.Get("Default.aspx?Tag=" & newTag).Text)
-        Assert.Contains(newTag, b.Get("Default.aspx").Text)
+        ' The cloud shows the new tag as text and links to its entries.
+        Dim link As Match = Regex.Match(b.Get("Default.aspx").Html, "href=""([^""]+)""[^>]*>" & Regex.Escape(WebUtility.HtmlEncode(newTag)) & "</a>")
+        Assert.True(link.Success, "no cloud link for " & newTag)
+        Assert.Contains(title, b.Get(WebUtility.HtmlDecode(link.Groups(1).Value)).Text)
+        Assert.Equal(0, site.OpenDatabaseHandles())
     End Sub
 
     <Fact>

@@ -62,6 +62,19 @@ Public Class SiteFixture
         Return port
     End Function
 
+    ''' <summary>How many handles the site's processes hold open on its database file: none between requests.</summary>
+    Public Function OpenDatabaseHandles() As Integer
+        Dim database As String = Path.Combine(SiteDir, "App_Data", "WeightLoss.sqlite")
+        Dim count As Integer = 0
+        For Each process As String In Directory.GetDirectories("/proc")
+            Try
+                count += Directory.GetFiles(Path.Combine(process, "fd")).Count(Function(fd) New FileInfo(fd).LinkTarget = database)
+            Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
+            End Try
+        Next
+        Return count
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Process.Start("kill", "-TERM " & server.Id).WaitForExit()
         If Not server.WaitForExit(15000) Then server.Kill(True)
