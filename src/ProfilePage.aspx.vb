@@ -80,7 +80,7 @@ Public Class ProfilePage
             Dim points As String
             ' Takes the newest nine entries by id, and they are plotted in that order, most recent
             ' first.
-            points = String.Format("select top 9 weight, entrydate from tblProgress where userid=@f1 order by id desc", "afsds")
+            points = "select top 9 weight, entrydate from tblProgress where userid=@f1 order by id desc"
             Dim data As DataTable = Me.GetData(points)
             ' An upper bound of Count - 1 gives empty arrays when no rows come back, so the loop
             ' does not run.
@@ -96,7 +96,7 @@ Public Class ProfilePage
             LineChart1.Series.Add(New LineChartSeries() With {.Name = "Change in Weight (Kgs)!", .Data = pointsArray})
             ' Categories are comma-separated, so a comma inside a label would split it into two.
             LineChart1.CategoriesAxis = String.Join(",", days)
-            LineChart1.ChartTitle = String.Format("Weight Loss History by Date")
+            LineChart1.ChartTitle = "Weight Loss History by Date"
             If (days.Length > 3) Then
                 ' Allows 75 pixels per entry once there are more than three, so nine entries give
                 ' 675. With three or fewer, the control's default width applies.
@@ -130,15 +130,14 @@ Public Class ProfilePage
 
 
         myConnection.Open()
-        Dim sda As New OleDbDataAdapter(myCommand)
 
-        Using con As OleDbConnection = myConnection
-            Using cmd As OleDbCommand = myCommand
-                Using adapter As New OleDbDataAdapter(cmd)
-                    cmd.CommandType = CommandType.Text
-                    cmd.Connection = myConnection
+        Using myConnection
+            Using myCommand
+                Using adapter As New OleDbDataAdapter(myCommand)
+                    myCommand.CommandType = CommandType.Text
+                    myCommand.Connection = myConnection
 
-                    adapter.SelectCommand = cmd
+                    adapter.SelectCommand = myCommand
                     adapter.Fill(dt)
                 End Using
             End Using

@@ -12,7 +12,7 @@ Public Class ProgressHistory
         Else
 
             Dim SQL As String
-            SQL = String.Format("select top 9 weight, entrydate from tblProgress where userid=@f1 order by id desc", "afsds")
+            SQL = "select top 9 weight, entrydate from tblProgress where userid=@f1 order by id desc"
 
             Dim dt As DataTable
             dt = GetData(SQL)
@@ -27,7 +27,7 @@ Public Class ProgressHistory
 
             LineChart1.Series.Add(New LineChartSeries() With {.Name = "Change in Weight (Kgs)!", .Data = weightprogress})
             LineChart1.CategoriesAxis = String.Join(",", days)
-            LineChart1.ChartTitle = (String.Format("Weight Loss History by Date"))
+            LineChart1.ChartTitle = "Weight Loss History by Date"
             If days.Length > 3 Then LineChart1.ChartWidth = (days.Length * 75).ToString()
             LineChart1.Visible = True
         End If
@@ -44,7 +44,6 @@ Public Class ProgressHistory
         cmd.Parameters.AddWithValue("@f1", Request.Params("UID"))
 
         con.Open()
-        Dim sda As New OleDbDataAdapter(cmd)
         Using con
             Using cmd
                 Using adapter As New OleDbDataAdapter(cmd)
