@@ -10,7 +10,7 @@ Public Class AddProgress
 
     End Sub
 
-    Protected Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSubmitProgress.Click
+    Protected Sub btnSubmitProgress_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSubmitProgress.Click
         ' Requires a signed-in member; GetUser returns Nothing otherwise and the next line throws.
         Dim theMember As System.Web.Security.MembershipUser = System.Web.Security.Membership.GetUser()
         Dim UserKey As String = theMember.ProviderUserKey.ToString()

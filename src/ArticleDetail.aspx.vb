@@ -64,7 +64,7 @@ Public Class ArticleDetail
 
     End Sub
 
-    Protected Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddComment.Click
+    Protected Sub btnAddComment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddComment.Click
         Dim Conn As OleDbConnection
         Dim Comm As OleDbCommand
         Dim SQLInsert As String

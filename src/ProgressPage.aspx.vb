@@ -242,7 +242,7 @@ Public Class ProgressPage
     End Sub
 
 
-    Protected Sub ImageButton1_Click(sender As Object, e As ImageClickEventArgs) Handles imgBtnLike.Click
+    Protected Sub imgBtnLike_Click(sender As Object, e As ImageClickEventArgs) Handles imgBtnLike.Click
 
         Dim ConnectionLike As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
         Using ConnectionLike
