@@ -35,7 +35,7 @@ Public Class CalculateBMI
             Dim myBMI As String = getBMI(txtWeight.Text, txtHeight.Text)
 
             'changes text of label to user's BMI
-            lblBMI.Text = Mybmi
+            lblBMI.Text = myBMI
 
 
             'Custome Labels which Displays the Result of the Calculated BMI Value.
@@ -43,31 +43,31 @@ Public Class CalculateBMI
                 ' Cases are tested top down and the first match wins, so each bound only excludes what
                 ' earlier cases took; a BMI of exactly 18.5 is Underweight and exactly 25 is Normal.
                 Case Is <= 16.5
-                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Severely Underweight!" +
+                    lblResult.Text = "Your BMI is " + myBMI + ", You are Severely Underweight!" +
                                                " <br/> Consult a Health Specialist and Increase your weight to achieve a Normal BMI!" +
                                                " <br/> Refer to the Chart Below for your Ideal BMI!"
                 Case Is <= 18.5
-                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Underweight!" +
+                    lblResult.Text = "Your BMI is " + myBMI + ", You are Underweight!" +
                                 " <br/> Consult a Health Specialist and Increase your weight to achieve a Normal BMI!" +
                                 " <br/> Refer to the Chart Below for your Ideal BMI!"
                 Case Is <= 25
-                    lblResult.Text = "Your BMI is " + Mybmi + ", You have a Normal BMI." + " <B>CONGRATULATIONS!</B>" +
+                    lblResult.Text = "Your BMI is " + myBMI + ", You have a Normal BMI." + " <B>CONGRATULATIONS!</B>" +
                                 " <br/> Exercise Regularly and Eat a Healthy Diet to Maintain your BMI!" +
                                 " <br/> Refer to the Chart Below for your Ideal BMI!"
                 Case Is <= 30
-                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Overweight!" +
+                    lblResult.Text = "Your BMI is " + myBMI + ", You are Overweight!" +
                                 " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
                                 " <br/> Refer to the Chart Below for your Ideal BMI!"
                 Case Is <= 35
-                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Obese!" +
+                    lblResult.Text = "Your BMI is " + myBMI + ", You are Obese!" +
                                  " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
                                  " <br/> Refer to the Chart Below for your Ideal BMI!"
                 Case Is <= 40
-                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Clinically Obese!" +
+                    lblResult.Text = "Your BMI is " + myBMI + ", You are Clinically Obese!" +
                                  " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
                                  " <br/> Refer to the Chart Below for your Ideal BMI!"
                 Case Is > 40
-                    lblResult.Text = "Your BMI is " + Mybmi + ", You are Dangerously Obese!" +
+                    lblResult.Text = "Your BMI is " + myBMI + ", You are Dangerously Obese!" +
                                  " <br/> Consult a Health Specialist and Decrease your weight to achieve a Normal BMI!" +
                                  " <br/> Refer to the Chart Below for your Ideal BMI!"
 

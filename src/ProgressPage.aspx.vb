@@ -125,16 +125,16 @@ Public Class ProgressPage
         Using ConnectionComment
             Dim SQLstringComment As String = "Insert into tblComments(Addedby,Title,Details,DateAdded,Progress_FKID) Values (@f1,@f2,@f3,@f4,@f5)"
 
-            Dim sqlCmmentCom As New OleDb.OleDbCommand(SQLstringComment, ConnectionComment)
-            sqlCmmentCom.CommandType = CommandType.Text
+            Dim sqlCommentCom As New OleDb.OleDbCommand(SQLstringComment, ConnectionComment)
+            sqlCommentCom.CommandType = CommandType.Text
 
-            sqlCmmentCom.Parameters.AddWithValue("@f1", Page.User.Identity.Name)
-            sqlCmmentCom.Parameters.AddWithValue("@f2", txtCTitle.Text)
-            sqlCmmentCom.Parameters.AddWithValue("@f3", txtComment.Text)
-            sqlCmmentCom.Parameters.AddWithValue("@f4", System.DateTime.Today)
-            sqlCmmentCom.Parameters.AddWithValue("@f5", Request.Params("PID"))
+            sqlCommentCom.Parameters.AddWithValue("@f1", Page.User.Identity.Name)
+            sqlCommentCom.Parameters.AddWithValue("@f2", txtCTitle.Text)
+            sqlCommentCom.Parameters.AddWithValue("@f3", txtComment.Text)
+            sqlCommentCom.Parameters.AddWithValue("@f4", System.DateTime.Today)
+            sqlCommentCom.Parameters.AddWithValue("@f5", Request.Params("PID"))
             ConnectionComment.Open()
-            sqlCmmentCom.ExecuteNonQuery()
+            sqlCommentCom.ExecuteNonQuery()
 
             '*********************************************
             'DISPLAY COMMENTS
@@ -169,11 +169,11 @@ Public Class ProgressPage
             For Each item As ListItem In cbTags.Items
                 If item.Selected = True Then
 
-                    Dim sqlCmmentTags As New OleDb.OleDbCommand(SQLstringTags, ConnectionTags)
-                    sqlCmmentTags.CommandType = CommandType.Text
-                    sqlCmmentTags.Parameters.AddWithValue("@f1", Request.Params("PID"))
-                    sqlCmmentTags.Parameters.AddWithValue("@f2", item.Value)
-                    sqlCmmentTags.ExecuteNonQuery()
+                    Dim sqlTagsCom As New OleDb.OleDbCommand(SQLstringTags, ConnectionTags)
+                    sqlTagsCom.CommandType = CommandType.Text
+                    sqlTagsCom.Parameters.AddWithValue("@f1", Request.Params("PID"))
+                    sqlTagsCom.Parameters.AddWithValue("@f2", item.Value)
+                    sqlTagsCom.ExecuteNonQuery()
 
                 End If
             Next
@@ -188,23 +188,23 @@ Public Class ProgressPage
             For Each AddTag As String In NewTags
 
                 Dim SQLstringNewTags As String = "insert into tblTags (Tag) values (@f1)"
-                Dim sqlCmmentNewTags As New OleDb.OleDbCommand(SQLstringNewTags, ConnectionTags)
-                sqlCmmentNewTags.CommandType = CommandType.Text
-                sqlCmmentNewTags.Parameters.AddWithValue("@f1", AddTag)
-                sqlCmmentNewTags.ExecuteNonQuery()
+                Dim sqlNewTagsCom As New OleDb.OleDbCommand(SQLstringNewTags, ConnectionTags)
+                sqlNewTagsCom.CommandType = CommandType.Text
+                sqlNewTagsCom.Parameters.AddWithValue("@f1", AddTag)
+                sqlNewTagsCom.ExecuteNonQuery()
 
                 Dim commandsNew As New OleDb.OleDbCommand("select top 1 ID from tblTags order by ID Desc", ConnectionTags)
-                Dim NewTagID As OleDb.OleDbDataReader
-                NewTagID = commandsNew.ExecuteReader
-                NewTagID.Read()
-                Dim NewID = NewTagID.GetValue(0)
-                NewTagID.Close()
+                Dim NewTagReader As OleDb.OleDbDataReader
+                NewTagReader = commandsNew.ExecuteReader
+                NewTagReader.Read()
+                Dim NewID = NewTagReader.GetValue(0)
+                NewTagReader.Close()
 
-                Dim sqlCmmentTags As New OleDb.OleDbCommand(SQLstringTags, ConnectionTags)
-                sqlCmmentTags.CommandType = CommandType.Text
-                sqlCmmentTags.Parameters.AddWithValue("@f1", Request.Params("PID"))
-                sqlCmmentTags.Parameters.AddWithValue("@f2", NewID)
-                sqlCmmentTags.ExecuteNonQuery()
+                Dim sqlTagsCom As New OleDb.OleDbCommand(SQLstringTags, ConnectionTags)
+                sqlTagsCom.CommandType = CommandType.Text
+                sqlTagsCom.Parameters.AddWithValue("@f1", Request.Params("PID"))
+                sqlTagsCom.Parameters.AddWithValue("@f2", NewID)
+                sqlTagsCom.ExecuteNonQuery()
 
             Next
         End Using
@@ -248,12 +248,12 @@ Public Class ProgressPage
         Using ConnectionLike
             Dim SQLstringLike As String = "Insert into tblProgressLikes(ProgressID, wlUserName) Values (@f1,@f2)"
 
-            Dim sqlCmmentLi As New OleDb.OleDbCommand(SQLstringLike, ConnectionLike)
-            sqlCmmentLi.CommandType = CommandType.Text
-            sqlCmmentLi.Parameters.AddWithValue("@f1", Request.Params("PID"))
-            sqlCmmentLi.Parameters.AddWithValue("@f2", User.Identity.Name)
+            Dim sqlLikeCom As New OleDb.OleDbCommand(SQLstringLike, ConnectionLike)
+            sqlLikeCom.CommandType = CommandType.Text
+            sqlLikeCom.Parameters.AddWithValue("@f1", Request.Params("PID"))
+            sqlLikeCom.Parameters.AddWithValue("@f2", User.Identity.Name)
             ConnectionLike.Open()
-            sqlCmmentLi.ExecuteNonQuery()
+            sqlLikeCom.ExecuteNonQuery()
         End Using
 
 
